@@ -32,8 +32,8 @@ Partial Public Class Form3
     Friend WithEvents CheckBox6 As System.Windows.Forms.CheckBox
     Friend WithEvents ComboBox4 As System.Windows.Forms.ComboBox
 
-    Dim allmail As Collection
-    Dim allapi As Collection
+    Dim allmail As New Collection
+    Dim allapi As New Collection
     Dim upxcnum As Integer
 
 
@@ -422,6 +422,90 @@ err_Renamed:
         Timer1.Enabled = True
 
 
+    End Sub
+
+    ''' <summary>
+    ''' The send thread. param is "group|region". Each address in allmail goes out through the next
+    ''' account of allapi in turn, with the group's templates in turn, until the list ends or
+    ''' Button21 clears isworking. Each result reaches the window through showresult.
+    ''' </summary>
+    Sub upload(ByVal param As Object)
+        Dim cs() As String = Split(param, "|")
+        Dim url As String = ""
+        If cs(1) = "美国东部（弗吉尼亚北部）" Then url = "http://mailrelay.example/amses2/postmail.php"
+        If cs(1) = "美国西部（俄勒冈）" Then url = "http://mailrelay.example/amses/postmail.php"
+        If cs(1) = "欧洲（爱尔兰）" Then url = "http://mailrelay.example/amses3/postmail.php"
+
+        Dim titles As New Collection
+        Dim contents As New Collection
+        Dim m_sqlconnection As New SQLiteConnection("Data Source=" & Application.StartupPath & "\task.db")
+        m_sqlconnection.Open()
+        Dim m_sqlcmd As New SQLiteCommand("select title,content from content where ca=@ca", m_sqlconnection)
+        m_sqlcmd.Parameters.AddWithValue("@ca", cs(0))
+        Dim m_dbdatareader As SQLiteDataReader = m_sqlcmd.ExecuteReader()
+        While (m_dbdatareader.Read())
+            titles.Add(CStr(m_dbdatareader(0)))
+            contents.Add(CStr(m_dbdatareader(1)))
+        End While
+        m_dbdatareader.Close()
+        m_sqlconnection.Close()
+
+        If titles.Count = 0 Then
+            Me.Invoke(New MethodInvoker(Sub() Me.TextBox5.Text = Me.TextBox5.Text & "分组" & cs(0) & "没有邮件模板" & vbCrLf))
+        Else
+            Dim i As Integer = 0
+            For Each mail As String In allmail
+                If isworking = False Then Exit For
+                Dim ma() As String = Split(mail, "|")
+                Dim api() As String = Split(allapi((i Mod allapi.Count) + 1), "|")
+                Dim t As Integer = (i Mod titles.Count) + 1
+                Dim result As String = ""
+                Try
+                    result = senddata("action=SendEmail&keyid=" & Base64Encode(api(0)) & "&key=" & Base64Encode(api(1)) & "&frommail=" & api(2) & "&tomail=" & ma(1) & "&title=" & HttpUtility.UrlEncode(titles(t)) & "&content=" & HttpUtility.UrlEncode(contents(t)), url, "")
+                Catch ex As Exception
+                End Try
+                Me.Invoke(New ListBoxCallBack(AddressOf showresult), ma(1), ma(0), titles(t), api(0), InStr(result, "RequestId") <> 0)
+                i = i + 1
+            Next
+        End If
+        Me.Invoke(New MethodInvoker(Sub() upxcnum = upxcnum - 1))
+    End Sub
+
+    ''' <summary>
+    ''' Runs on the UI thread for each mail of a run: a line in TextBox5, the mailbox row's status,
+    ''' and for a sent mail a history row.
+    ''' </summary>
+    Sub showresult(ByVal tom As String, ByVal id As String, ByVal title As String, ByVal keys As String, ByVal YesOrNo As Boolean)
+        Dim m_sqlconnection As New SQLiteConnection("Data Source=" & Application.StartupPath & "\task.db")
+        m_sqlconnection.Open()
+        Dim m_sqlcmd As New SQLiteCommand("update mailbox set status=@status where id=@id", m_sqlconnection)
+        m_sqlcmd.Parameters.AddWithValue("@status", IIf(YesOrNo, "发送成功", "发送失败"))
+        m_sqlcmd.Parameters.AddWithValue("@id", id)
+        m_sqlcmd.ExecuteNonQuery()
+        If YesOrNo Then
+            Me.TextBox5.Text = Me.TextBox5.Text & tom & " 发送成功" & vbCrLf
+            m_sqlcmd = New SQLiteCommand("insert into histry(email,title,key,ndate) values (@email,@title,@key,@ndate)", m_sqlconnection)
+            m_sqlcmd.Parameters.AddWithValue("@email", tom)
+            m_sqlcmd.Parameters.AddWithValue("@title", title)
+            m_sqlcmd.Parameters.AddWithValue("@key", keys)
+            m_sqlcmd.Parameters.AddWithValue("@ndate", CStr(Now()))
+            m_sqlcmd.ExecuteNonQuery()
+        Else
+            Me.TextBox5.Text = Me.TextBox5.Text & tom & " 发送失败" & vbCrLf
+        End If
+        m_sqlconnection.Close()
+    End Sub
+
+    Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        If upxcnum = 0 Then
+            Timer1.Enabled = False
+            isworking = False
+            Me.Button20.Enabled = True
+            Me.Button21.Enabled = False
+            Me.TextBox5.Text = Me.TextBox5.Text & "发送完成" & vbCrLf
+            loadlistview1("")
+            loadlistview5()
+        End If
     End Sub
 
 End Class

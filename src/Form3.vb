@@ -36,7 +36,7 @@ Partial Public Class Form3
     ''' </summary>
     Function senddata(data, url, refer)
         Dim post As String = data
-        Dim postBuffer As Byte() = Text.Encoding.ASCII.GetBytes(post)
+        Dim postBuffer As Byte() = System.Text.Encoding.ASCII.GetBytes(post)
         Dim strm As Stream, response As HttpWebResponse
         Dim urrl As String = url
         Dim request As HttpWebRequest = HttpWebRequest.Create(New Uri(urrl))
@@ -240,6 +240,16 @@ rep:
                 ' caller's frame never returns while the loop runs.
                 yzeng()
             End If
+        End If
+    End Sub
+    ''' <summary>
+    ''' The target of jieshule, called by yzeng when the licence server ends the login.
+    ''' </summary>
+    Sub jieshu(ByVal YesOrNo As Boolean)
+        If YesOrNo Then
+            isworking = False
+            MsgBox("登录已失效，请重新登录", MsgBoxStyle.OkOnly, "提示")
+            End
         End If
     End Sub
     Sub loadlistview5()

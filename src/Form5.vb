@@ -1,0 +1,46 @@
+Imports System.Data.SQLite
+
+''' <summary>
+''' Edit template: the fields of Form4, filled from content row nid and saved back into it.
+''' </summary>
+Public Class Form5
+    Inherits Form4
+
+    Public Sub New()
+        MyBase.New()
+        Me.Text = "编辑模板"
+        AddHandler Me.Load, AddressOf Me.Form5_Load
+    End Sub
+
+    Private Sub Form5_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Dim m_sqlconnection As New SQLiteConnection("Data Source=" & Application.StartupPath & "\task.db")
+        m_sqlconnection.Open()
+        Dim m_sqlcmd As New SQLiteCommand("select title,content from content where id=@id", m_sqlconnection)
+        m_sqlcmd.Parameters.AddWithValue("@id", nid)
+        Dim m_dbdatareader As SQLiteDataReader = m_sqlcmd.ExecuteReader()
+        If m_dbdatareader.Read() Then
+            Me.TextBox1.Text = m_dbdatareader(0).ToString
+            Me.TextBox2.Text = m_dbdatareader(1).ToString
+        End If
+        m_dbdatareader.Close()
+        m_sqlconnection.Close()
+    End Sub
+
+    Protected Overrides Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        If Me.TextBox1.Text = "" Then
+            MsgBox("邮件标题不能为空", , "提示")
+            Exit Sub
+        End If
+        Dim m_sqlconnection As New SQLiteConnection("Data Source=" & Application.StartupPath & "\task.db")
+        m_sqlconnection.Open()
+        Dim m_sqlcmd As New SQLiteCommand(m_sqlconnection)
+        m_sqlcmd.CommandText = "update content set title=@title,content=@content where id=@id"
+        m_sqlcmd.Parameters.AddWithValue("@title", Me.TextBox1.Text)
+        m_sqlcmd.Parameters.AddWithValue("@content", Me.TextBox2.Text)
+        m_sqlcmd.Parameters.AddWithValue("@id", nid)
+        m_sqlcmd.ExecuteNonQuery()
+        m_sqlconnection.Close()
+        Form3.loadlistview2()
+        Me.Close()
+    End Sub
+End Class
