@@ -58,14 +58,14 @@ Public Class JobTests
     Sub AddressesAddListTickDeleteClear()
         Raise(MainForm.Button3)
         Ui(Sub() MainForm.email.Text = "")
-        Assert.Equal("邮件或分类不能为空", Answer(MainForm.Button17))
+        Assert.Equal("邮件或分类不能为空", Answer(Sub() Raise(MainForm.Button17)))
         For Each address In {"a@client.example", "b@client.example"}
             Ui(Sub() MainForm.email.Text = address)
             Raise(MainForm.Button17)
         Next
         Query("insert into mailbox(email,ca,status) values ('other@client.example','其他分组','尚未发送')")
         Raise(MainForm.Button4)
-        Raise(MainForm.CheckBox1)
+        TickAll(MainForm.CheckBox1)
         Ui(Sub()
                Assert.Equal(2, MainForm.ListView1.CheckedItems.Count)
                Assert.Equal("a@client.example", MainForm.ListView1.Items(0).SubItems(2).Text)
@@ -80,8 +80,9 @@ Public Class JobTests
     <Fact>
     Sub ImportThroughForm7()
         Raise(MainForm.Button7)
-        Ui(Sub() My.MyProject.Forms.Form7.TextBox1.Text = "c@client.example" & vbCrLf & vbCrLf & "d@client.example")
-        Ui(Sub() Raise(My.MyProject.Forms.Form7.Button1))
+        Dim form7 = Dialog(Function() My.MyProject.Forms.Form7)
+        Ui(Sub() form7.TextBox1.Text = "c@client.example" & vbCrLf & vbCrLf & "d@client.example")
+        Raise(form7.Button1)
         Assert.Equal(2L, Query("select count(*) from mailbox where email in ('c@client.example','d@client.example') and ca='默认分组' and status='尚未发送'"))
     End Sub
 
@@ -89,7 +90,124 @@ Public Class JobTests
     Sub ExportWritesOnlySentAddresses()
         File.Delete(Application.StartupPath & "/success.txt")
         Query("insert into mailbox(email,ca,status) values ('sent@client.example','默认分组','发送成功'),('failed@client.example','默认分组','发送失败')")
-        Assert.Equal("导出成功", Answer(MainForm.Button2))
+        Assert.Equal("导出成功", Answer(Sub() Raise(MainForm.Button2)))
         Assert.Equal("sent@client.example" & vbCrLf, File.ReadAllText(Application.StartupPath & "/success.txt"))
+    End Sub
+
+    <Fact>
+    Sub NewGroupThroughForm6ShowsInEveryGroupBox()
+        Raise(MainForm.Button16)
+        Dim form6 = Dialog(Function() My.MyProject.Forms.Form6)
+        Assert.Equal("分组名称不能为空", Answer(Sub() Raise(form6.Button1)))
+        Ui(Sub() form6.TextBox1.Text = "展会客户")
+        Raise(form6.Button1)
+        Ui(Sub()
+               For Each box In {MainForm.ComboBox1, MainForm.ComboBox2, MainForm.ComboBox3}
+                   Assert.Contains("展会客户", box.Items.Cast(Of Object).Select(Function(item) item.ToString()))
+               Next
+           End Sub)
+    End Sub
+
+    <Fact>
+    Sub TemplatesAddEditTickDeleteClear()
+        Raise(MainForm.Button12)
+        Ui(Sub() MainForm.ComboBox3.Text = "模板分组")
+        Raise(MainForm.Button9)
+        Dim form4 = Dialog(Function() My.MyProject.Forms.Form4)
+        Assert.Equal("邮件标题不能为空", Answer(Sub() Raise(form4.Button1)))
+        Ui(Sub()
+               form4.TextBox1.Text = "新品上市"
+               form4.TextBox2.Text = "正文"
+           End Sub)
+        Raise(form4.Button1)
+        Ui(Sub() MainForm.ListView2.Items(0).Selected = True)
+        Raise(MainForm.Button10)
+        Dim form5 = Dialog(Function() My.MyProject.Forms.Form5)
+        Ui(Sub()
+               Assert.Equal("新品上市", form5.TextBox1.Text)
+               form5.TextBox2.Text = "新正文"
+           End Sub)
+        Raise(form5.Button1)
+        Assert.Equal("新品上市|新正文|模板分组", Query("select title||'|'||content||'|'||ca from content"))
+        Query("insert into content(title,content,ca) values ('t2','c2','模板分组'),('t3','c3','模板分组')")
+        Raise(MainForm.Button8)
+        TickAll(MainForm.CheckBox2)
+        Ui(Sub() MainForm.ListView2.Items(0).Checked = False)
+        Raise(MainForm.Button11)
+        Assert.Equal("新品上市", Query("select group_concat(title) from content"))
+        Raise(MainForm.Button12)
+        Assert.Equal(0L, Query("select count(*) from content"))
+    End Sub
+
+    <Fact>
+    Sub AccountsAddTickDelete()
+        Query("delete from amses")
+        Ui(Sub()
+               MainForm.keyid.Text = "AKIDONE"
+               MainForm.key.Text = ""
+               MainForm.fjr.Text = "one@sender.example"
+           End Sub)
+        Assert.Equal("请先填写完整再提交", Answer(Sub() Raise(MainForm.Button13)))
+        Ui(Sub() MainForm.key.Text = "secret")
+        Raise(MainForm.Button13)
+        Query("insert into amses(keyid,key,email) values ('AKIDTWO','secret2','two@sender.example')")
+        Raise(MainForm.Button14)
+        TickAll(MainForm.CheckBox3)
+        Ui(Sub() MainForm.ListView3.Items(1).Checked = False)
+        Raise(MainForm.Button15)
+        Assert.Equal("AKIDTWO", Query("select group_concat(keyid) from amses"))
+    End Sub
+
+    <Fact>
+    Sub HistoryRefreshTickDeleteClear()
+        Query("insert into histry(email,title,key,ndate) values ('x@client.example','t','AKID','2026-12-16'),('y@client.example','t','AKID','2026-12-16')")
+        Raise(MainForm.Button30)
+        TickAll(MainForm.CheckBox7)
+        Ui(Sub() MainForm.ListView5.Items(0).Checked = False)
+        Raise(MainForm.Button31)
+        Assert.Equal(1L, Query("select count(*) from histry"))
+        Raise(MainForm.Button32)
+        Assert.Equal(0L, Query("select count(*) from histry"))
+    End Sub
+
+    <Fact>
+    Sub CloudListShowsTableCloud()
+        Query("insert into cloud(keyid,key,email,temp) values ('AKIDCLOUD','k','cloud@sender.example','模板')")
+        Ui(Sub() MainForm.loadlistview4())
+        Ui(Sub() Assert.Equal("cloud@sender.example", MainForm.ListView4.Items(0).SubItems(4).Text))
+    End Sub
+
+    <Fact>
+    Sub TestMailStopsAtRefusedTrialUnlock()
+        Dim sent As Object = ""
+        Assert.Equal("Component unlock failed", Answer(Sub() Ui(Sub() sent = MainForm.dosendmail())))
+        Assert.Null(sent)
+    End Sub
+
+    <Fact>
+    Sub GethtmlReturnsTheRelayReply()
+        Assert.Contains("InvalidAction", MainForm.gethtml("http://mailrelay.example/amses/postmail.php"))
+    End Sub
+
+    ''' <summary>Two sending accounts, listed, and an empty outbox.</summary>
+    Private Sub AddAccounts()
+        Array.ForEach(Directory.GetFiles(Outbox), AddressOf File.Delete)
+        Query("delete from amses")
+        Query("insert into amses(keyid,key,email) values ('AKIDONE','secret+/1','one@sender.example'),('AKIDTWO','secret2','two@sender.example')")
+        Raise(MainForm.Button14)
+    End Sub
+
+    <Fact>
+    Sub VerifySenderInEachRegion()
+        AddAccounts()
+        Assert.Equal("请至少选择一个用户Keyid验证", Answer(Sub() Raise(MainForm.Button18)))
+        TickAll(MainForm.CheckBox3)
+        For Each region In {"US East", "US West", "Europe"}
+            Ui(Sub() MainForm.ComboBox4.SelectedIndex = Array.IndexOf({"US East", "US West", "Europe"}, region))
+            Raise(MainForm.Button18)
+            Ui(Sub() Assert.Equal("验证邮件已发送至one@sender.example" & vbCrLf & "验证邮件已发送至two@sender.example" & vbCrLf, MainForm.TextBox5.Text))
+            Assert.Single(Mail("Region: " & region & vbLf & "KeyId: AKIDONE" & vbLf & "From: one@sender.example" & vbLf & "To: one@sender.example"))
+            Assert.Single(Mail("Region: " & region & vbLf & "KeyId: AKIDTWO" & vbLf & "From: two@sender.example" & vbLf & "To: two@sender.example"))
+        Next
     End Sub
 End Class

@@ -30,13 +30,25 @@ Module Window
         MainForm.Invoke(action)
     End Sub
 
+    ''' <summary>The dialog a click has opened: the default instance of the UI thread.</summary>
+    Function Dialog(Of T As Form)(ByVal instance As Func(Of T)) As T
+        Dialog = MainForm.Invoke(instance)
+        Assert.True(Dialog.Visible)
+    End Function
+
     ''' <summary>Raises a control's event (Click unless named) as the user's pointer does.</summary>
     Sub Raise(ByVal control As Control, Optional ByVal handler As String = "OnClick")
         Ui(Sub() control.GetType().GetMethod(handler, BindingFlags.Instance Or BindingFlags.NonPublic, Nothing, {GetType(EventArgs)}, Nothing).Invoke(control, {EventArgs.Empty}))
     End Sub
 
-    ''' <summary>Raises Click and returns the text of the message box it shows, closing it.</summary>
-    Function Answer(ByVal control As Control) As String
+    ''' <summary>Ticks a "tick all" box from unticked, as a click does.</summary>
+    Sub TickAll(ByVal box As CheckBox)
+        Ui(Sub() box.Checked = False)
+        Raise(box)
+    End Sub
+
+    ''' <summary>Does what a user does and returns the text of the message box shown, closing it.</summary>
+    Function Answer(ByVal action As Action) As String
         Dim text As String = ""
         Dim closer As New Timers.Timer(300)
         AddHandler closer.Elapsed, Sub() MainForm.BeginInvoke(New MethodInvoker(
@@ -49,7 +61,7 @@ Module Window
                 Next
             End Sub))
         closer.Start()
-        Raise(control)
+        action()
         closer.Dispose()
         Return text
     End Function
