@@ -89,6 +89,7 @@ Public Class JobTests
     <Fact>
     Sub ExportWritesOnlySentAddresses()
         File.Delete(Application.StartupPath & "/success.txt")
+        Query("delete from mailbox")
         Query("insert into mailbox(email,ca,status) values ('sent@client.example','默认分组','发送成功'),('failed@client.example','默认分组','发送失败')")
         Assert.Equal("导出成功", Answer(Sub() Raise(MainForm.Button2)))
         Assert.Equal("sent@client.example" & vbCrLf, File.ReadAllText(Application.StartupPath & "/success.txt"))
@@ -209,5 +210,44 @@ Public Class JobTests
             Assert.Single(Mail("Region: " & region & vbLf & "KeyId: AKIDONE" & vbLf & "From: one@sender.example" & vbLf & "To: one@sender.example"))
             Assert.Single(Mail("Region: " & region & vbLf & "KeyId: AKIDTWO" & vbLf & "From: two@sender.example" & vbLf & "To: two@sender.example"))
         Next
+    End Sub
+
+    <Fact>
+    Sub SendRunMailsTheGroupThroughTheTickedAccountsInTurn()
+        AddAccounts()
+        Query("delete from mailbox")
+        Query("delete from histry")
+        Query("insert into content(title,content,ca) values ('Spring offer','Our prices','发送组')")
+        Query("insert into mailbox(email,ca,status) values ('r1@client.example','发送组','尚未发送'),('r2@client.example','发送组','尚未发送'),('r3@client.example','发送组','尚未发送'),('r4@client.example','空组','尚未发送')")
+        Dim run = Sub(group As String, action As Action)
+                      Ui(Sub() MainForm.ComboBox2.Text = group)
+                      action()
+                      WaitFor(Function() MainForm.Invoke(Function() MainForm.TextBox5.Text).Contains("发送完成"))
+                  End Sub
+        Ui(Sub() MainForm.ComboBox2.Text = "")
+        Assert.Equal("请填写完整再提交", Answer(Sub() Raise(MainForm.Button20)))
+        Ui(Sub() MainForm.ComboBox2.Text = "发送组")
+        Assert.Equal("请至少选择一个账户Keyid进行发布", Answer(Sub() Raise(MainForm.Button20)))
+        TickAll(MainForm.CheckBox3)
+        Ui(Sub() MainForm.ComboBox4.SelectedIndex = 2)
+        run("空组", Sub() Raise(MainForm.Button20))
+        Ui(Sub() Assert.Contains("没有邮件模板", MainForm.TextBox5.Text))
+        run("发送组", Sub() Raise(MainForm.Button20))
+        Ui(Sub() Assert.Contains("r3@client.example 发送成功", MainForm.TextBox5.Text))
+        For Each sent In {"AKIDONE|one@sender.example|r1", "AKIDTWO|two@sender.example|r2", "AKIDONE|one@sender.example|r3"}
+            Dim field = sent.Split("|"c)
+            Assert.Single(Mail("Region: Europe" & vbLf & "KeyId: " & field(0) & vbLf & "From: " & field(1) & vbLf & "To: " & field(2) & "@client.example" & vbLf & "Subject: Spring offer" & vbLf & vbLf & "Our prices"))
+        Next
+        Assert.Equal(3L, Query("select count(*) from mailbox where status='发送成功'"))
+        Assert.Equal(3L, Query("select count(*) from histry where title='Spring offer' and key in ('AKIDONE','AKIDTWO')"))
+        Ui(Sub() MainForm.CheckBox6.Checked = True)
+        run("发送组", Sub() Raise(MainForm.Button20))
+        Assert.Equal(3, Directory.GetFiles(Outbox).Length)
+        Ui(Sub() MainForm.CheckBox6.Checked = False)
+        run("发送组", Sub() Ui(Sub()
+                                  Raise(MainForm.Button20)
+                                  Raise(MainForm.Button21)
+                              End Sub))
+        Assert.InRange(Directory.GetFiles(Outbox).Length, 3, 5)
     End Sub
 End Class
