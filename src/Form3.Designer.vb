@@ -512,7 +512,7 @@ Partial Class Form3
             .Size = New Size(880, 495)
         End With
         Me.Panel8.Controls.Add(Me.ListView5)
-        Me.Timer1.Interval = 1000
+        Me.Timer1.Interval = 500
         AddHandler Me.Timer1.Tick, AddressOf Me.Timer1_Tick
         Me.ClientSize = New Size(900, 620)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.None

@@ -1,16 +1,17 @@
 ''' <summary>
-''' One test a job of the main window, each acting through Form3's own controls and dialogs.
+''' One test a job of the main window, each acting through Form3's own controls and dialogs. Each
+''' class runs in a runner of its own (tests/run), so that each ends before the refused licence
+''' heartbeat ends the program.
 ''' </summary>
-Public Class JobTests
-    Private Shared ReadOnly Outbox As String = Application.StartupPath & "/outbox"
-
+Public MustInherit Class OnTheMainWindow
     Sub New()
         Start()
     End Sub
+End Class
 
-    Private Shared Function Mail(ByVal text As String) As String()
-        Return Directory.GetFiles(Outbox).Select(Function(f) File.ReadAllText(f)).Where(Function(m) m.Contains(text)).ToArray()
-    End Function
+''' <summary>The window itself: its start, the licence heartbeat, the tabs and the test mail.</summary>
+Public Class WindowTests
+    Inherits OnTheMainWindow
 
     <Fact>
     Sub StartMakesDatabaseAndLoadsEveryList()
@@ -53,6 +54,18 @@ Public Class JobTests
         WaitFor(Function() MainForm.Invoke(Function() MainForm.WindowState) = FormWindowState.Minimized)
         Ui(Sub() MainForm.WindowState = FormWindowState.Normal)
     End Sub
+
+    <Fact>
+    Sub TestMailStopsAtRefusedTrialUnlock()
+        Dim sent As Object = ""
+        Assert.Equal("Component unlock failed", Answer(Sub() Ui(Sub() sent = MainForm.dosendmail())))
+        Assert.Null(sent)
+    End Sub
+End Class
+
+''' <summary>The lists and their dialogs: addresses, groups, templates, accounts, history and cloud.</summary>
+Public Class ListTests
+    Inherits OnTheMainWindow
 
     <Fact>
     Sub AddressesAddListTickDeleteClear()
@@ -177,25 +190,15 @@ Public Class JobTests
         Ui(Sub() MainForm.loadlistview4())
         Ui(Sub() Assert.Equal("cloud@sender.example", MainForm.ListView4.Items(0).SubItems(4).Text))
     End Sub
+End Class
 
-    <Fact>
-    Sub TestMailStopsAtRefusedTrialUnlock()
-        Dim sent As Object = ""
-        Assert.Equal("Component unlock failed", Answer(Sub() Ui(Sub() sent = MainForm.dosendmail())))
-        Assert.Null(sent)
-    End Sub
+''' <summary>The mail relay, reached through the stub server: a page fetched and the sender verified.</summary>
+Public Class RelayTests
+    Inherits OnTheMainWindow
 
     <Fact>
     Sub GethtmlReturnsTheRelayReply()
         Assert.Contains("InvalidAction", MainForm.gethtml("http://mailrelay.example/amses/postmail.php"))
-    End Sub
-
-    ''' <summary>Two sending accounts, listed, and an empty outbox.</summary>
-    Private Sub AddAccounts()
-        Array.ForEach(Directory.GetFiles(Outbox), AddressOf File.Delete)
-        Query("delete from amses")
-        Query("insert into amses(keyid,key,email) values ('AKIDONE','secret+/1','one@sender.example'),('AKIDTWO','secret2','two@sender.example')")
-        Raise(MainForm.Button14)
     End Sub
 
     <Fact>
@@ -211,6 +214,11 @@ Public Class JobTests
             Assert.Single(Mail("Region: " & region & vbLf & "KeyId: AKIDTWO" & vbLf & "From: two@sender.example" & vbLf & "To: two@sender.example"))
         Next
     End Sub
+End Class
+
+''' <summary>The send run through the relay.</summary>
+Public Class SendRunTests
+    Inherits OnTheMainWindow
 
     <Fact>
     Sub SendRunMailsTheGroupThroughTheTickedAccountsInTurn()

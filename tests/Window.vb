@@ -80,4 +80,19 @@ Module Window
         End While
         Assert.True(done())
     End Sub
+
+    Public ReadOnly Outbox As String = Application.StartupPath & "/outbox"
+
+    ''' <summary>The messages in the stub server's outbox that hold the text.</summary>
+    Function Mail(ByVal text As String) As String()
+        Return Directory.GetFiles(Outbox).Select(Function(f) File.ReadAllText(f)).Where(Function(m) m.Contains(text)).ToArray()
+    End Function
+
+    ''' <summary>Two sending accounts, listed, and an empty outbox.</summary>
+    Sub AddAccounts()
+        Array.ForEach(Directory.GetFiles(Outbox), AddressOf File.Delete)
+        Query("delete from amses")
+        Query("insert into amses(keyid,key,email) values ('AKIDONE','secret+/1','one@sender.example'),('AKIDTWO','secret2','two@sender.example')")
+        Raise(MainForm.Button14)
+    End Sub
 End Module
