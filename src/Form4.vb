@@ -44,7 +44,7 @@ Public Class Form4
         Me.ResumeLayout(False)
     End Sub
 
-    Protected Overridable Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         If Me.TextBox1.Text = "" Then
             MsgBox("邮件标题不能为空", , "提示")
             Exit Sub
@@ -52,13 +52,20 @@ Public Class Form4
         Dim m_sqlconnection As New SQLiteConnection("Data Source=" & Application.StartupPath & "\task.db")
         m_sqlconnection.Open()
         Dim m_sqlcmd As New SQLiteCommand(m_sqlconnection)
-        m_sqlcmd.CommandText = "insert into content(title,content,ca) values (@title,@content,@ca)"
+        SetCommand(m_sqlcmd)
         m_sqlcmd.Parameters.AddWithValue("@title", Me.TextBox1.Text)
         m_sqlcmd.Parameters.AddWithValue("@content", Me.TextBox2.Text)
-        m_sqlcmd.Parameters.AddWithValue("@ca", Form3.ComboBox3.Text)
         m_sqlcmd.ExecuteNonQuery()
         m_sqlconnection.Close()
         Form3.loadlistview2()
         Me.Close()
+    End Sub
+
+    ''' <summary>
+    ''' The statement that stores the template: a new row in the group chosen on Form3.
+    ''' </summary>
+    Protected Overridable Sub SetCommand(ByVal m_sqlcmd As SQLiteCommand)
+        m_sqlcmd.CommandText = "insert into content(title,content,ca) values (@title,@content,@ca)"
+        m_sqlcmd.Parameters.AddWithValue("@ca", Form3.ComboBox3.Text)
     End Sub
 End Class

@@ -26,21 +26,8 @@ Public Class Form5
         m_sqlconnection.Close()
     End Sub
 
-    Protected Overrides Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        If Me.TextBox1.Text = "" Then
-            MsgBox("邮件标题不能为空", , "提示")
-            Exit Sub
-        End If
-        Dim m_sqlconnection As New SQLiteConnection("Data Source=" & Application.StartupPath & "\task.db")
-        m_sqlconnection.Open()
-        Dim m_sqlcmd As New SQLiteCommand(m_sqlconnection)
+    Protected Overrides Sub SetCommand(ByVal m_sqlcmd As SQLiteCommand)
         m_sqlcmd.CommandText = "update content set title=@title,content=@content where id=@id"
-        m_sqlcmd.Parameters.AddWithValue("@title", Me.TextBox1.Text)
-        m_sqlcmd.Parameters.AddWithValue("@content", Me.TextBox2.Text)
         m_sqlcmd.Parameters.AddWithValue("@id", nid)
-        m_sqlcmd.ExecuteNonQuery()
-        m_sqlconnection.Close()
-        Form3.loadlistview2()
-        Me.Close()
     End Sub
 End Class
