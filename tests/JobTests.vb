@@ -76,11 +76,11 @@ Public Class ListTests
             Ui(Sub() MainForm.email.Text = address)
             Raise(MainForm.Button17)
         Next
-        Query("insert into mailbox(email,ca,status) values ('other@client.example','其他分组','尚未发送')")
+        Query("insert into mailbox(email,ca,status) values ('other@client.example','其他分组','尚未发送'),('c@client.example','默认分组','尚未发送')")
         Raise(MainForm.Button4)
         TickAll(MainForm.CheckBox1)
         Ui(Sub()
-               Assert.Equal(2, MainForm.ListView1.CheckedItems.Count)
+               Assert.Equal(3, MainForm.ListView1.CheckedItems.Count)
                Assert.Equal("a@client.example", MainForm.ListView1.Items(0).SubItems(2).Text)
                MainForm.ListView1.Items(0).Checked = False
            End Sub)
