@@ -21,7 +21,7 @@ Public Class WindowTests
                Assert.Equal(3, MainForm.ComboBox4.Items.Count)
                Assert.Equal("默认分组", MainForm.ComboBox1.Text & "")
                Assert.Equal("默认分组", MainForm.ComboBox3.Text & "")
-               Assert.Equal(6, MainForm.ListView4.Columns.Count + MainForm.ListView5.Columns.Count - MainForm.ListView2.Columns.Count - 1)
+               Assert.Equal({5, 5, 5, 6, 6}, {MainForm.ListView1, MainForm.ListView2, MainForm.ListView3, MainForm.ListView4, MainForm.ListView5}.Select(Function(list) list.Columns.Count))
                Assert.StartsWith("当前用户：", MainForm.Label14.Text)
            End Sub)
     End Sub
