@@ -93,6 +93,8 @@ Partial Public Class Form3
         loadlistview1("")
         Exit Sub
 err_Renamed:
+        If mydbnew_renamed IsNot Nothing Then mydbnew_renamed.Rollback()
+        Conn.Close()
         If Not (Err.Number = 0) Then
             MsgBox("删除出错", , "提示")
             Exit Sub
@@ -144,6 +146,8 @@ err_Renamed:
         loadlistview2()
         Exit Sub
 err_Renamed:
+        If mydbnew_renamed IsNot Nothing Then mydbnew_renamed.Rollback()
+        Conn.Close()
         If Not (Err.Number = 0) Then
             MsgBox("删除出错", , "提示")
             Exit Sub
@@ -227,6 +231,7 @@ err_Renamed:
 
         Exit Sub
 err_Renamed:
+        m_sqlconnection.Close()
         If Not (Err.Number = 0) Then
             MsgBox("保存出错", 0 + 64, "提示")
             Exit Sub
@@ -288,6 +293,8 @@ err_Renamed:
         loadlistview3()
         Exit Sub
 err_Renamed:
+        If mydbnew_renamed IsNot Nothing Then mydbnew_renamed.Rollback()
+        Conn.Close()
         If Not (Err.Number = 0) Then
             MsgBox("删除出错", , "提示")
             Exit Sub

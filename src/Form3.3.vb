@@ -104,9 +104,11 @@ Partial Public Class Form3
         ' The list is reloaded only after the commit and close, so it shows the stored state.
         loadlistview5()
         Exit Sub
-' Any runtime error in the block jumps here. One generic message is shown, and the list is not
-' reloaded.
+' Any runtime error in the block jumps here. The open transaction is rolled back and the
+' connection closed, one generic message is shown, and the list is not reloaded.
 ll:
+        If trans IsNot Nothing Then trans.Rollback()
+        conn1.Close()
         If Err.Number <> 0 Then
             MsgBox("删除出错", MsgBoxStyle.OkOnly, "提示")
 
@@ -126,6 +128,7 @@ ll:
         loadlistview5()
         Exit Sub
 ll:
+        conn1.Close()
         If Err.Number <> 0 Then
             MsgBox("删除出错", MsgBoxStyle.OkOnly, "提示")
 
@@ -178,6 +181,8 @@ ll:
         Exit Sub
 ' Errors from opening, reading or writing land here. Lines already appended stay in the file.
 ll:
+        If dr IsNot Nothing Then dr.Close()
+        conn1.Close()
         If Err.Number <> 0 Then
             MsgBox("导出出错", MsgBoxStyle.Information, "提示")
         End If

@@ -288,9 +288,9 @@ rep:
             itm.SubItems.AddRange(New String() {dr(0), dr(1), dr(2), dr(3), dr(4)})
             ii = ii + 1
         End While
-        dr.Close()
-        cnn.Close()
 rep:
+        If dr IsNot Nothing Then dr.Close()
+        cnn.Close()
     End Sub
 
     Sub loadca()
@@ -314,13 +314,13 @@ rep:
             ComboBox3.Items.Add(dr(1))
         End While
         ' Picks the first value in each box. With no rows this throws and the handler skips the
-        ' rest.
+        ' other boxes.
         ComboBox1.SelectedIndex = 0
         ComboBox2.SelectedIndex = 0
         ComboBox3.SelectedIndex = 0
-        dr.Close()
-        cnn.Close()
 rep:
+        If dr IsNot Nothing Then dr.Close()
+        cnn.Close()
     End Sub
 
     Sub loadlistview4()
@@ -357,9 +357,9 @@ rep:
             itm.SubItems.AddRange(New String() {dr(0), dr(1), dr(2), dr(3), dr(4)})
             ii = ii + 1
         End While
-        dr.Close()
-        cnn.Close()
 rep:
+        If dr IsNot Nothing Then dr.Close()
+        cnn.Close()
     End Sub
 
     Sub loadlistview3()
@@ -394,9 +394,9 @@ rep:
             itm.SubItems.AddRange(New String() {dr(0), dr(1), dr(2), dr(3)})
             ii = ii + 1
         End While
-        dr.Close()
-        cnn.Close()
 rep:
+        If dr IsNot Nothing Then dr.Close()
+        cnn.Close()
     End Sub
 
     '加载Listview1
@@ -439,9 +439,9 @@ rep:
             itm.SubItems.AddRange(New String() {dr(0), dr(1), dr(2), dr(3)})
             ii = ii + 1
         End While
-        dr.Close()
-        cnn.Close()
 rep:
+        If dr IsNot Nothing Then dr.Close()
+        cnn.Close()
     End Sub
 
     Sub loadlistview2()
@@ -476,9 +476,9 @@ rep:
             itm.SubItems.AddRange(New String() {dr(0), dr(1), dr(2), dr(3)})
             ii = ii + 1
         End While
-        dr.Close()
-        cnn.Close()
 rep:
+        If dr IsNot Nothing Then dr.Close()
+        cnn.Close()
     End Sub
 
     Function Base64Encode(str)
