@@ -519,7 +519,7 @@ Partial Class Form3
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Name = "Form3"
         Me.Text = "外贸EDM营销系统"
-        AddHandler Me.Load, AddressOf Me.Form1_Load
+        AddHandler Me.Load, AddressOf Me.Form3_Load
         Me.ResumeLayout(False)
     End Sub
 

@@ -84,7 +84,7 @@ Partial Public Class Form3
     ''' query task.db tables, so the schema must exist first. Otherwise their error handlers leave
     ''' the views empty with no message.
     ''' </summary>
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Form3_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
         ' "1" stands for the PictureBox4/Panel2 tab, so PictureBox4's hover handlers leave its
         ' image alone.
         dingwei = "1"
@@ -640,7 +640,7 @@ rep:
     End Sub
 
     Private Sub PictureBox4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        ' "1" shows Panel2, the same state Form1_Load starts in.
+        ' "1" shows Panel2, the same state Form3_Load starts in.
         dingwei = "1"
         Panel4.Visible = False
         Panel3.Visible = False
