@@ -67,7 +67,7 @@ Partial Public Class Form3
     End Sub
 
     Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        On Error GoTo err_Renamed
+        On Error GoTo err
         Dim i As Integer
         Dim ConnStr As String = "Data Source=" & Application.StartupPath & "\task.db"  '设置连接访问Sqlite数据库的连接字符串
         Dim Conn As SQLiteConnection = New SQLiteConnection(ConnStr)     '创建连接对象
@@ -77,7 +77,7 @@ Partial Public Class Form3
 
 
         Conn.Open()       '打开连接
-        Dim mydbnew_renamed As SQLiteTransaction = Conn.BeginTransaction()
+        Dim trans As SQLiteTransaction = Conn.BeginTransaction()
         For i = 0 To Me.ListView1.Items.Count - 1
             If Me.ListView1.Items(i).Checked = True Then
                 Command = New SQLiteCommand(Conn)
@@ -88,12 +88,12 @@ Partial Public Class Form3
             End If
             Application.DoEvents()
         Next
-        mydbnew_renamed.Commit()
+        trans.Commit()
         Conn.Close()
         loadlistview1("")
         Exit Sub
-err_Renamed:
-        If mydbnew_renamed IsNot Nothing Then mydbnew_renamed.Rollback()
+err:
+        If trans IsNot Nothing Then trans.Rollback()
         Conn.Close()
         If Not (Err.Number = 0) Then
             MsgBox("删除出错", , "提示")
@@ -119,7 +119,7 @@ err_Renamed:
     End Sub
 
     Private Sub Button11_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        On Error GoTo err_Renamed
+        On Error GoTo err
         Dim i As Integer
         Dim ConnStr As String = "Data Source=" & Application.StartupPath & "\task.db"  '设置连接访问Sqlite数据库的连接字符串
         Dim Conn As SQLiteConnection = New SQLiteConnection(ConnStr)     '创建连接对象
@@ -130,7 +130,7 @@ err_Renamed:
 
         Conn.Open()       '打开连接
 
-        Dim mydbnew_renamed As SQLiteTransaction = Conn.BeginTransaction()
+        Dim trans As SQLiteTransaction = Conn.BeginTransaction()
         For i = 0 To Me.ListView2.Items.Count - 1
             If Me.ListView2.Items(i).Checked = True Then
                 Command = New SQLiteCommand(Conn)
@@ -141,12 +141,12 @@ err_Renamed:
             End If
             Application.DoEvents()
         Next
-        mydbnew_renamed.Commit()
+        trans.Commit()
         Conn.Close()
         loadlistview2()
         Exit Sub
-err_Renamed:
-        If mydbnew_renamed IsNot Nothing Then mydbnew_renamed.Rollback()
+err:
+        If trans IsNot Nothing Then trans.Rollback()
         Conn.Close()
         If Not (Err.Number = 0) Then
             MsgBox("删除出错", , "提示")
@@ -212,7 +212,7 @@ err_Renamed:
 
 
     Private Sub Button17_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        On Error GoTo err_Renamed
+        On Error GoTo err
         If Me.email.Text = "" Or Me.ComboBox1.Text = "" Then
             MsgBox("邮件或分类不能为空", , "提示")
             Exit Sub
@@ -230,7 +230,7 @@ err_Renamed:
         loadlistview1(Me.ComboBox1.Text)
 
         Exit Sub
-err_Renamed:
+err:
         m_sqlconnection.Close()
         If Not (Err.Number = 0) Then
             MsgBox("保存出错", 0 + 64, "提示")
@@ -266,7 +266,7 @@ err_Renamed:
     End Sub
 
     Private Sub Button15_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        On Error GoTo err_Renamed
+        On Error GoTo err
         Dim i As Integer
         Dim ConnStr As String = "Data Source=" & Application.StartupPath & "\task.db"  '设置连接访问Sqlite数据库的连接字符串
         Dim Conn As SQLiteConnection = New SQLiteConnection(ConnStr)     '创建连接对象
@@ -277,7 +277,7 @@ err_Renamed:
 
         Conn.Open()       '打开连接
 
-        Dim mydbnew_renamed As SQLiteTransaction = Conn.BeginTransaction()
+        Dim trans As SQLiteTransaction = Conn.BeginTransaction()
         For i = 0 To Me.ListView3.Items.Count - 1
             If Me.ListView3.Items(i).Checked = True Then
                 Command = New SQLiteCommand(Conn)
@@ -288,12 +288,12 @@ err_Renamed:
             End If
             Application.DoEvents()
         Next
-        mydbnew_renamed.Commit()
+        trans.Commit()
         Conn.Close()
         loadlistview3()
         Exit Sub
-err_Renamed:
-        If mydbnew_renamed IsNot Nothing Then mydbnew_renamed.Rollback()
+err:
+        If trans IsNot Nothing Then trans.Rollback()
         Conn.Close()
         If Not (Err.Number = 0) Then
             MsgBox("删除出错", , "提示")
@@ -321,7 +321,7 @@ err_Renamed:
     End Sub
 
     Private Sub Button18_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        On Error GoTo err_Renamed
+        On Error GoTo err
         If Me.ListView3.CheckedItems.Count = 0 Then
             MsgBox("请至少选择一个用户Keyid验证", , "提示")
             Exit Sub
@@ -354,7 +354,7 @@ err_Renamed:
             End If
         Next
         Exit Sub
-err_Renamed:
+err:
         If Not (Err.Number = 0) Then
             MsgBox("发送验证出错", 0 + 64, "提示")
             Exit Sub

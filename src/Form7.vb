@@ -37,7 +37,7 @@ Public Class Form7
         End If
         Dim Conn As New SQLiteConnection("Data Source=" & Application.StartupPath & "\task.db")
         Conn.Open()
-        Dim mydbnew_renamed As SQLiteTransaction = Conn.BeginTransaction()
+        Dim trans As SQLiteTransaction = Conn.BeginTransaction()
         For Each line As String In Me.TextBox1.Lines
             If Trim(line) <> "" Then
                 Dim Command As New SQLiteCommand("insert into mailbox(email,ca,status) values (@email,@ca,'尚未发送')", Conn)
@@ -46,7 +46,7 @@ Public Class Form7
                 Command.ExecuteNonQuery()
             End If
         Next
-        mydbnew_renamed.Commit()
+        trans.Commit()
         Conn.Close()
         Form3.loadlistview1("")
         Me.Close()
