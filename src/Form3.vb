@@ -35,11 +35,9 @@ Partial Public Class Form3
     ''' must URL-encode data before passing it.
     ''' </summary>
     Function senddata(data, url, refer)
-        Dim post As String = data
-        Dim postBuffer As Byte() = System.Text.Encoding.ASCII.GetBytes(post)
+        Dim postBuffer As Byte() = System.Text.Encoding.ASCII.GetBytes(data)
         Dim strm As Stream, response As HttpWebResponse
-        Dim urrl As String = url
-        Dim request As HttpWebRequest = HttpWebRequest.Create(New Uri(urrl))
+        Dim request As HttpWebRequest = HttpWebRequest.Create(New Uri(url))
 
         request.Referer = refer
         request.Timeout = 300000
@@ -98,47 +96,35 @@ Partial Public Class Form3
             Dim cnn As New SQLite.SQLiteConnection("Data Source=" + Application.StartupPath + "\task.db")
             cnn.Open()
             Dim cmd As System.Data.Common.DbCommand = cnn.CreateCommand
-            Dim ssql As String
             ' Column order matters: the loaders read fields by position, and loadlistview1 reads
             ' dr(0) to dr(3) as id, email, ca, status.
-            ssql = "create table [mailbox] ([id] INTEGER PRIMARY KEY, [email] TEXT,[ca] TEXT,[status] TEXT)"
             cmd.Connection = cnn
-            cmd.CommandText = ssql
+            cmd.CommandText = "create table [mailbox] ([id] INTEGER PRIMARY KEY, [email] TEXT,[ca] TEXT,[status] TEXT)"
             cmd.ExecuteNonQuery()
 
-            Dim ssq As String
-            ssq = "create table [amses] ([id] INTEGER PRIMARY KEY, [keyid] TEXT,[key] TEXT,[email] TEXT)"
             cmd.Connection = cnn
-            cmd.CommandText = ssq
+            cmd.CommandText = "create table [amses] ([id] INTEGER PRIMARY KEY, [keyid] TEXT,[key] TEXT,[email] TEXT)"
             cmd.ExecuteNonQuery()
 
-            Dim eq As String
             ' The cloud table has five columns, which loadlistview4 reads as dr(0) to dr(4).
-            eq = "create table [cloud] ([id] INTEGER PRIMARY KEY, [keyid] TEXT,[key] TEXT,[email] TEXT,[temp] TEXT)"
             cmd.Connection = cnn
-            cmd.CommandText = eq
+            cmd.CommandText = "create table [cloud] ([id] INTEGER PRIMARY KEY, [keyid] TEXT,[key] TEXT,[email] TEXT,[temp] TEXT)"
             cmd.ExecuteNonQuery()
 
-            Dim ssqsq As String
-            ssqsq = "create table [ca] ([id] INTEGER PRIMARY KEY, [ca] TEXT)"
             cmd.Connection = cnn
-            cmd.CommandText = ssqsq
+            cmd.CommandText = "create table [ca] ([id] INTEGER PRIMARY KEY, [ca] TEXT)"
             cmd.ExecuteNonQuery()
             ' Seeds one row so loadca always has an item for SelectedIndex = 0. With an empty
             ' table that assignment throws, and loadca's handler jumps out.
             cmd.CommandText = "insert into ca(ca) values ('默认分组')"
             cmd.ExecuteNonQuery()
-            Dim ss As String
             ' loadlistview2 shows title and ca, and keeps content in a zero-width column.
-            ss = "create table [content] ([id] INTEGER PRIMARY KEY, [title] TEXT, [content] TEXT, [ca] TEXT)"
             cmd.Connection = cnn
-            cmd.CommandText = ss
+            cmd.CommandText = "create table [content] ([id] INTEGER PRIMARY KEY, [title] TEXT, [content] TEXT, [ca] TEXT)"
             cmd.ExecuteNonQuery()
-            Dim sa As String
             ' loadlistview5 reads these five fields in this order.
-            sa = "create table [histry] ([id] INTEGER PRIMARY KEY, [email] TEXT,[title] TEXT,[key] TEXT,[ndate] TEXT)"
             cmd.Connection = cnn
-            cmd.CommandText = sa
+            cmd.CommandText = "create table [histry] ([id] INTEGER PRIMARY KEY, [email] TEXT,[title] TEXT,[key] TEXT,[ndate] TEXT)"
             cmd.ExecuteNonQuery()
 
 
@@ -307,7 +293,6 @@ rep:
         Dim cmd As New SQLite.SQLiteCommand(cnn)
         cmd.CommandText = "select * from ca"
         Dim dr As SQLite.SQLiteDataReader = cmd.ExecuteReader()
-        Dim ii As Int64 = 0
         While dr.Read()
             ComboBox1.Items.Add(dr(1))
             ComboBox2.Items.Add(dr(1))
