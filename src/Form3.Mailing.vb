@@ -54,12 +54,10 @@ Partial Public Class Form3
     Private Sub Button3_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Dim m_sqlconnection As SQLiteConnection
         Dim m_sqlcmd As SQLiteCommand
-        Dim sqlstr As String
         m_sqlconnection = New SQLiteConnection("Data Source=" & Application.StartupPath & "\task.db")
         m_sqlconnection.Open()
         m_sqlcmd = New SQLiteCommand(m_sqlconnection)
-        sqlstr = "delete from mailbox where 1=1"
-        m_sqlcmd.CommandText = "" & sqlstr & ""
+        m_sqlcmd.CommandText = "delete from mailbox where 1=1"
         m_sqlcmd.ExecuteNonQuery()
         m_sqlconnection.Close()
         m_sqlconnection = Nothing
@@ -72,8 +70,6 @@ Partial Public Class Form3
         Dim ConnStr As String = "Data Source=" & Application.StartupPath & "\task.db"  '设置连接访问Sqlite数据库的连接字符串
         Dim Conn As SQLiteConnection = New SQLiteConnection(ConnStr)     '创建连接对象
         Dim Command As SQLiteCommand                                '创建Sql语句执行对象
-        Dim sqlstr As String
-        Dim msg As String
 
 
         Conn.Open()       '打开连接
@@ -81,8 +77,7 @@ Partial Public Class Form3
         For i = 0 To Me.ListView1.Items.Count - 1
             If Me.ListView1.Items(i).Checked = True Then
                 Command = New SQLiteCommand(Conn)
-                sqlstr = "delete from mailbox where ID=@id"
-                Command.CommandText = "" & sqlstr & ""     '设置 Sql语句
+                Command.CommandText = "delete from mailbox where ID=@id"     '设置 Sql语句
                 Command.Parameters.AddWithValue("@id", Me.ListView1.Items(i).SubItems(1).Text)
                 Command.ExecuteNonQuery()           '执行Sql语句
             End If
@@ -124,8 +119,6 @@ err:
         Dim ConnStr As String = "Data Source=" & Application.StartupPath & "\task.db"  '设置连接访问Sqlite数据库的连接字符串
         Dim Conn As SQLiteConnection = New SQLiteConnection(ConnStr)     '创建连接对象
         Dim Command As SQLiteCommand                                '创建Sql语句执行对象
-        Dim sqlstr As String
-        Dim msg As String
 
 
         Conn.Open()       '打开连接
@@ -134,8 +127,7 @@ err:
         For i = 0 To Me.ListView2.Items.Count - 1
             If Me.ListView2.Items(i).Checked = True Then
                 Command = New SQLiteCommand(Conn)
-                sqlstr = "delete from content where ID=@id"
-                Command.CommandText = "" & sqlstr & ""     '设置 Sql语句
+                Command.CommandText = "delete from content where ID=@id"     '设置 Sql语句
                 Command.Parameters.AddWithValue("@id", Me.ListView2.Items(i).SubItems(1).Text)
                 Command.ExecuteNonQuery()           '执行Sql语句
             End If
@@ -157,12 +149,10 @@ err:
     Private Sub Button12_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Dim m_sqlconnection As SQLiteConnection
         Dim m_sqlcmd As SQLiteCommand
-        Dim sqlstr As String
         m_sqlconnection = New SQLiteConnection("Data Source=" & Application.StartupPath & "\task.db")
         m_sqlconnection.Open()
         m_sqlcmd = New SQLiteCommand(m_sqlconnection)
-        sqlstr = "delete from content where 1=1"
-        m_sqlcmd.CommandText = "" & sqlstr & ""
+        m_sqlcmd.CommandText = "delete from content where 1=1"
         m_sqlcmd.ExecuteNonQuery()
         m_sqlconnection.Close()
         m_sqlconnection = Nothing
@@ -233,7 +223,7 @@ err:
 err:
         m_sqlconnection.Close()
         If Not (Err.Number = 0) Then
-            MsgBox("保存出错", 0 + 64, "提示")
+            MsgBox("保存出错", MsgBoxStyle.Information, "提示")
             Exit Sub
         End If
     End Sub
@@ -271,8 +261,6 @@ err:
         Dim ConnStr As String = "Data Source=" & Application.StartupPath & "\task.db"  '设置连接访问Sqlite数据库的连接字符串
         Dim Conn As SQLiteConnection = New SQLiteConnection(ConnStr)     '创建连接对象
         Dim Command As SQLiteCommand                                '创建Sql语句执行对象
-        Dim sqlstr As String
-        Dim msg As String
 
 
         Conn.Open()       '打开连接
@@ -281,8 +269,7 @@ err:
         For i = 0 To Me.ListView3.Items.Count - 1
             If Me.ListView3.Items(i).Checked = True Then
                 Command = New SQLiteCommand(Conn)
-                sqlstr = "delete from amses where ID=@id"
-                Command.CommandText = "" & sqlstr & ""     '设置 Sql语句
+                Command.CommandText = "delete from amses where ID=@id"     '设置 Sql语句
                 Command.Parameters.AddWithValue("@id", Me.ListView3.Items(i).SubItems(1).Text)
                 Command.ExecuteNonQuery()           '执行Sql语句
             End If
@@ -356,7 +343,7 @@ err:
         Exit Sub
 err:
         If Not (Err.Number = 0) Then
-            MsgBox("发送验证出错", 0 + 64, "提示")
+            MsgBox("发送验证出错", MsgBoxStyle.Information, "提示")
             Exit Sub
         End If
     End Sub
@@ -371,7 +358,6 @@ err:
         Dim i As Integer
         Dim m_sqlconnection As SQLiteConnection
         Dim m_sqlcmd As SQLiteCommand
-        Dim sqlstr As String
 
         Dim m_dbdatareader As SQLiteDataReader
 
