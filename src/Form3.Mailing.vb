@@ -319,18 +319,18 @@ err:
         Dim i As Integer
         For i = 0 To Me.ListView3.Items.Count - 1
             If Me.ListView3.Items(i).Checked = True Then
-                Dim atr2 As Object = Base64Encode(Me.ListView3.Items(i).SubItems(2).Text)
-                Dim atr3 As Object = Base64Encode(Me.ListView3.Items(i).SubItems(3).Text)
+                Dim keyidBase64 As Object = Base64Encode(Me.ListView3.Items(i).SubItems(2).Text)
+                Dim keyBase64 As Object = Base64Encode(Me.ListView3.Items(i).SubItems(3).Text)
 
                 Dim result As String = ""
                 If Me.ComboBox4.Text = "美国东部（弗吉尼亚北部）" Then
-                    result = senddata("action=VerifiedEmailAddresses&keyid=" & atr2 & "&key=" & atr3 & "&frommail=" & Me.ListView3.Items(i).SubItems(4).Text, "http://mailrelay.example/amses2/postmail.php", "")
+                    result = senddata("action=VerifiedEmailAddresses&keyid=" & keyidBase64 & "&key=" & keyBase64 & "&frommail=" & Me.ListView3.Items(i).SubItems(4).Text, "http://mailrelay.example/amses2/postmail.php", "")
                 End If
                 If Me.ComboBox4.Text = "美国西部（俄勒冈）" Then
-                    result = senddata("action=VerifiedEmailAddresses&keyid=" & atr2 & "&key=" & atr3 & "&frommail=" & Me.ListView3.Items(i).SubItems(4).Text, "http://mailrelay.example/amses/postmail.php", "")
+                    result = senddata("action=VerifiedEmailAddresses&keyid=" & keyidBase64 & "&key=" & keyBase64 & "&frommail=" & Me.ListView3.Items(i).SubItems(4).Text, "http://mailrelay.example/amses/postmail.php", "")
                 End If
                 If Me.ComboBox4.Text = "欧洲（爱尔兰）" Then
-                    result = senddata("action=VerifiedEmailAddresses&keyid=" & atr2 & "&key=" & atr3 & "&frommail=" & Me.ListView3.Items(i).SubItems(4).Text, "http://mailrelay.example/amses3/postmail.php", "")
+                    result = senddata("action=VerifiedEmailAddresses&keyid=" & keyidBase64 & "&key=" & keyBase64 & "&frommail=" & Me.ListView3.Items(i).SubItems(4).Text, "http://mailrelay.example/amses3/postmail.php", "")
                 End If
 
                 If InStr(result, "RequestId") <> 0 Then
